@@ -1,0 +1,104 @@
+Option Explicit On 
+
+Imports System.IO
+
+Public Class QuickPlay
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+        rcCaption = New Rectangle(0, 0, Width, Height)
+    End Sub
+
+    Private rcCaption As Rectangle
+
+    ''' <summary>
+    ''' WM_NCHITTEST is fully answered by FCW. Exit Sub skips the base handler so its result is not
+    ''' overwritten.
+    ''' </summary>
+    Protected Overrides Sub WndProc(ByRef m As Message)
+        Const WM_NCHITTEST = 132
+        If m.Msg = WM_NCHITTEST Then
+            ApiHitTestHandling.FCW(Me, m, rcCaption)
+            Exit Sub
+        End If
+        MyBase.WndProc(m)
+    End Sub
+
+
+#Region "Get Data"
+    ''' <summary>
+    ''' OpenURL returns the first part of the response. GetChunk then returns up to 20048 more
+    ''' characters per call until it yields nothing, which ends the loop.
+    ''' </summary>
+    Private Function GetFile(ByVal URL As String)
+
+        Dim Contents As Object
+        Dim AccumulatedContents As Object
+        Dim RetVal As Object
+
+        ' Open file on URL.
+        AccumulatedContents = INET.OpenURL(URL)
+
+        Contents = INET.GetChunk(20048)
+        Do While Len(Contents)
+            ' This keeps the window responsive during the download, but events such as clicks can
+            ' run mid-loop.
+            Application.DoEvents()
+            AccumulatedContents = AccumulatedContents & Contents
+            Contents = INET.GetChunk(20048)
+        Loop
+
+        ' Display data.
+        DATA.Text = CType(AccumulatedContents, String)
+        RetVal = AccumulatedContents
+        Return RetVal
+    End Function
+#End Region
+
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+    End Sub
+
+    Private Sub COVER_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles COVER.Click
+        If Me.COVER.Tag <> "" Then
+            WMP.launchURL(CType(Me.COVER.Tag, String))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' This ends the process outright. The loop in Main never exits on its own.
+    ''' </summary>
+    Private Sub ExitButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.Click
+        End
+    End Sub
+    ''' <summary>
+    ''' SearchB1/B2 and ExitB1/B2 sit below the 120-pixel client height, so they only hold the
+    ''' normal and hover images.
+    ''' </summary>
+    Private Sub SearchButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchButton.MouseEnter
+        SearchButton.Image = SearchB2.Image
+    End Sub
+
+    Private Sub SearchButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchButton.MouseLeave
+        SearchButton.Image = SearchB1.Image
+    End Sub
+
+    Private Sub ExitButton_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.MouseEnter
+        ExitButton.Image = ExitB2.Image
+    End Sub
+
+    Private Sub ExitButton_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.MouseLeave
+        ExitButton.Image = ExitB1.Image
+    End Sub
+
+    Private Sub Search_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Search.KeyPress
+        ' Nothing is passed as the event args, so the click handler must not read e.
+        If Microsoft.VisualBasic.Asc(e.KeyChar) = Keys.Enter Then SearchButton_Click(sender, Nothing)
+    End Sub
+
+End Class
