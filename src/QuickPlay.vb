@@ -96,6 +96,20 @@ Public Class QuickPlay
         ExitButton.Image = ExitB1.Image
     End Sub
 
+    ''' <summary>
+    ''' The site answers the cover's address on its first line and the item's on its second, or
+    ''' nothing when nothing is found.
+    ''' </summary>
+    Private Sub SearchButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchButton.Click
+        Dim Found() As String
+        If Search.Text = "" Then Exit Sub
+        Found = CType(GetFile("http://media.example/search?q=" & Uri.EscapeDataString(Search.Text)), String) _
+            .Split(New Char() {ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+        If Found.Length < 2 Then Exit Sub
+        COVER.Image = Image.FromStream(New ImageStream.ImageToDownload(Found(0)).BeginDownload())
+        COVER.Tag = Found(1)
+    End Sub
+
     Private Sub Search_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Search.KeyPress
         ' Nothing is passed as the event args, so the click handler must not read e.
         If Microsoft.VisualBasic.Asc(e.KeyChar) = Keys.Enter Then SearchButton_Click(sender, Nothing)
