@@ -52,19 +52,13 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub SearchShowsTheFoundCoverAndAddress()
+    Public Sub SearchByClickOrEnterShowsTheFoundCoverAndAddress()
         Using form As New QuickPlay.QuickPlay()
             form.Search.Text = "moon"
             Raise(form.SearchButton, "OnClick", EventArgs.Empty)
             Assert.Equal(New Size(30, 20), form.COVER.Image.Size)
             Assert.Equal("http://media.example/BlueMoon.mp3", form.COVER.Tag)
             Assert.StartsWith("media.example/BlueMoon.jpg", form.DATA.Text)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub EnterInTheSearchBoxSearches()
-        Using form As New QuickPlay.QuickPlay()
             form.Search.Text = "sky"
             Raise(form.Search, "OnKeyPress", New KeyPressEventArgs(ControlChars.Cr))
             Assert.Equal(New Size(40, 25), form.COVER.Image.Size)
