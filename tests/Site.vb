@@ -9,7 +9,7 @@ Public Class Site
 
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Public ReadOnly Proxy As String
-    Public ReadOnly Log As New Text.StringBuilder()
+    Private ReadOnly Log As New Text.StringBuilder()
     Private ReadOnly Server As Process
 
     Public Sub New()
