@@ -71,7 +71,7 @@ Public Class QuickPlay
     End Sub
 
     ''' <summary>
-    ''' This ends the process outright. The loop in Main never exits on its own.
+    ''' This ends the process outright.
     ''' </summary>
     Private Sub ExitButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.Click
         End

@@ -11,12 +11,12 @@ Module main
             imgContent = objForm.INET.OpenURL("http://media.example/status.jpg", 1)
             objForm.COVER.Image = System.Drawing.Image.FromStream(New System.IO.MemoryStream(imgContent))
             objForm.COVER.Tag = "http://media.example"
-            ' This loop stands in for Application.Run. Any exception silently ends the program.
-            While True
+            ' This loop stands in for Application.Run, and ends when the form is closed.
+            While Not objForm.IsDisposed
                 Application.DoEvents()
             End While
         Catch ex As Exception
-            'Do nothing'
+            MsgBox(ex.Message)
         End Try
     End Sub
 #End Region

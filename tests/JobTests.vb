@@ -1,3 +1,4 @@
+Imports System.Net
 Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports QuickPlay
@@ -31,7 +32,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub StartShowsTheStatusImageAndExitEndsTheProgram()
+    Public Sub StartShowsTheStatusImageAndExitOrClosingEndsTheProgram()
         Dim program As Process = Site.Run("QuickPlay.exe", "", Site.Proxy)
         Try
             Dim window As String = ""
@@ -41,7 +42,7 @@ Public Class JobTests
                 Threading.Thread.Sleep(200)
             Next
             Assert.Contains("GET /status.jpg 200", Site.Requests())
-            ' main ends at once when the image can't be decoded.
+            ' The program keeps running until Exit.
             Assert.False(program.WaitForExit(1000))
             Dim width As Integer = Integer.Parse(Regex.Match(Xdotool("getwindowgeometry " & window), "Geometry: (\d+)").Groups(1).Value)
             Xdotool("mousemove --window " & window & " " & (232 * width \ 400 + 20) & " 107 click 1")
@@ -49,6 +50,18 @@ Public Class JobTests
         Finally
             If Not program.HasExited Then program.Kill()
         End Try
+        Dim mainThread As New Threading.Thread(AddressOf Global.QuickPlay.main.Main)
+        mainThread.IsBackground = True
+        mainThread.Start()
+        Dim form As QuickPlay.QuickPlay = Nothing
+        For tries As Integer = 1 To 100
+            form = Application.OpenForms.OfType(Of QuickPlay.QuickPlay)().FirstOrDefault()
+            If form IsNot Nothing AndAlso form.COVER.Image IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(200)
+        Next
+        Assert.Equal(New Size(10, 10), form.COVER.Image.Size)
+        form.Invoke(New MethodInvoker(AddressOf form.Close))
+        Assert.True(mainThread.Join(10000))
     End Sub
 
     <Fact>
@@ -129,9 +142,22 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub ImageDownloadAddsAMissingScheme()
+    Public Sub ImageDownloadAddsAMissingSchemeAndKeepsASecureOne()
         Dim expected As Byte() = File.ReadAllBytes(Path.Combine(Site.Folder, "RedSky.jpg"))
         Assert.Equal(expected, New ImageStream.ImageToDownload("media.example/RedSky.jpg").BeginDownload().ToArray())
         Assert.Equal(expected, New ImageStream.ImageToDownload("http://media.example/RedSky.jpg").BeginDownload().ToArray())
+        WebRequest.RegisterPrefix("https://media.example/", New SecureAsPlain())
+        Assert.Equal(expected, New ImageStream.ImageToDownload("https://media.example/RedSky.jpg").BeginDownload().ToArray())
     End Sub
+
+    ''' <summary>
+    ''' The site stand-in speaks no TLS: a request for an https address of the site goes to its http one.
+    ''' </summary>
+    Private Class SecureAsPlain
+        Implements IWebRequestCreate
+
+        Public Function Create(ByVal uri As Uri) As WebRequest Implements IWebRequestCreate.Create
+            Return WebRequest.Create("http://" & uri.Authority & uri.PathAndQuery)
+        End Function
+    End Class
 End Class

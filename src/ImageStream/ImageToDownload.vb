@@ -7,6 +7,7 @@ Public Class ImageToDownload
 
     Private sI2D_URL2Download As String
     Private Const PREFIX As String = "http://"
+    Private Const SECURE_PREFIX As String = "https://"
 
     Sub New(ByVal sURL As String)
         sI2D_URL2Download = sURL
@@ -14,16 +15,17 @@ Public Class ImageToDownload
 
     Function BeginDownload() As MemoryStream
 
-        Dim oW As New WebClient()
         Dim memstream As MemoryStream
 
         ' Make sure the URL is valid
-        If Not sI2D_URL2Download.ToLower().StartsWith(PREFIX) Then
+        If Not sI2D_URL2Download.ToLower().StartsWith(PREFIX) AndAlso Not sI2D_URL2Download.ToLower().StartsWith(SECURE_PREFIX) Then
             sI2D_URL2Download = PREFIX & sI2D_URL2Download
         End If
 
         ' DownloadData holds the whole response in memory before the stream is built.
-        memstream = New MemoryStream(oW.DownloadData(sI2D_URL2Download))
+        Using oW As New WebClient()
+            memstream = New MemoryStream(oW.DownloadData(sI2D_URL2Download))
+        End Using
         Return memstream
     End Function
 End Class
