@@ -20,7 +20,6 @@ Public Class QuickPlay
     ''' overwritten.
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As Message)
-        Const WM_NCHITTEST = 132
         If m.Msg = WM_NCHITTEST Then
             ApiHitTestHandling.FCW(Me, m, rcCaption)
             Exit Sub
