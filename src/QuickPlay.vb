@@ -37,7 +37,6 @@ Public Class QuickPlay
 
         Dim Contents As Object
         Dim AccumulatedContents As Object
-        Dim RetVal As Object
 
         ' Open file on URL.
         AccumulatedContents = INET.OpenURL(URL)
@@ -52,9 +51,8 @@ Public Class QuickPlay
         Loop
 
         ' Display data.
-        DATA.Text = CType(AccumulatedContents, String)
-        RetVal = AccumulatedContents
-        Return RetVal
+        DATA.Text = AccumulatedContents
+        Return AccumulatedContents
     End Function
 #End Region
 
@@ -65,7 +63,7 @@ Public Class QuickPlay
 
     Private Sub COVER_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles COVER.Click
         If Me.COVER.Tag <> "" Then
-            WMP.launchURL(CType(Me.COVER.Tag, String))
+            WMP.launchURL(Me.COVER.Tag)
         End If
     End Sub
 
