@@ -19,7 +19,7 @@ Partial Public Class QuickPlay
     Friend WithEvents DATA As System.Windows.Forms.TextBox
     Friend WithEvents COVER As System.Windows.Forms.PictureBox
     Friend WithEvents ExitB1 As System.Windows.Forms.PictureBox
-    Friend WithEvents SearchButto3n As System.Windows.Forms.Button
+    Friend WithEvents PlainSearchButton As System.Windows.Forms.Button
     Friend WithEvents SearchButton As System.Windows.Forms.PictureBox
     Friend WithEvents ExitButton As System.Windows.Forms.PictureBox
     Friend WithEvents SearchB1 As System.Windows.Forms.PictureBox
@@ -34,7 +34,7 @@ Partial Public Class QuickPlay
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(QuickPlay))
         Me.Search = New System.Windows.Forms.TextBox
-        Me.SearchButto3n = New System.Windows.Forms.Button
+        Me.PlainSearchButton = New System.Windows.Forms.Button
         Me.DATA = New System.Windows.Forms.TextBox
         Me.COVER = New System.Windows.Forms.PictureBox
         Me.SearchButton = New System.Windows.Forms.PictureBox
@@ -62,13 +62,13 @@ Partial Public Class QuickPlay
         Me.Search.Text = ""
         Me.Search.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
-        'SearchButto3n
+        'PlainSearchButton
         '
-        Me.SearchButto3n.Location = New System.Drawing.Point(168, 144)
-        Me.SearchButto3n.Name = "SearchButto3n"
-        Me.SearchButto3n.Size = New System.Drawing.Size(216, 24)
-        Me.SearchButto3n.TabIndex = 2
-        Me.SearchButto3n.Text = "Search"
+        Me.PlainSearchButton.Location = New System.Drawing.Point(168, 144)
+        Me.PlainSearchButton.Name = "PlainSearchButton"
+        Me.PlainSearchButton.Size = New System.Drawing.Size(216, 24)
+        Me.PlainSearchButton.TabIndex = 2
+        Me.PlainSearchButton.Text = "Search"
         '
         'DATA
         '
@@ -184,7 +184,7 @@ Partial Public Class QuickPlay
         Me.Controls.Add(Me.SearchButton)
         Me.Controls.Add(Me.COVER)
         Me.Controls.Add(Me.DATA)
-        Me.Controls.Add(Me.SearchButto3n)
+        Me.Controls.Add(Me.PlainSearchButton)
         Me.Controls.Add(Me.Search)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
